@@ -236,7 +236,7 @@ Partial Public Class frmSET
             With objNEW
                 .SubItems(0).Text = strSET(0)
                 ' Sub-items are added in enm項目 order, so column indexes follow the enum.
-                For intCNT As enm項目 = enm項目.シーン To enm項目.弾
+                For intCNT As enm項目 = enm項目.シーン To enm項目.弾丸
                     .SubItems.Add(strSET(intCNT))
                 Next intCNT
             End With
@@ -266,7 +266,7 @@ Partial Public Class frmSET
             End If
         End If
         With lstSAV.Items(intROW)
-            For intCNT As enm項目 = enm項目.ソート To enm項目.弾
+            For intCNT As enm項目 = enm項目.ソート To enm項目.弾丸
                 .SubItems(intCNT).Text = strSET(intCNT)
             Next intCNT
         End With
@@ -358,7 +358,7 @@ Partial Public Class frmSET
                 strSET = colEVT.Keys.Cast(Of Object)()(intROW_2)
                 objEVT = イベント取得(colEVT, strSET)
                 Select Case objEVT.intTYP
-                    Case enumイベント.移動, enumイベント.切換
+                    Case enmイベント.ジャンプ, enmイベント.入力
                         Dim strFLE1 As String = ""
                         Dim strFLE2 As String = ""
                         Dim bolCHK As Boolean = False
@@ -382,8 +382,8 @@ Partial Public Class frmSET
                             bolCNG = True
                             ' A jump with no scene left, or a branch with both lists empty, is
                             ' removed rather than rewritten.
-                            If (objEVT.intTYP = enumイベント.移動 And strFLE1 <> "") Or _
-                               (objEVT.intTYP = enumイベント.切換 And (strFLE1 & strFLE2) <> "") Then
+                            If (objEVT.intTYP = enmイベント.ジャンプ And strFLE1 <> "") Or _
+                               (objEVT.intTYP = enmイベント.入力 And (strFLE1 & strFLE2) <> "") Then
                                 ' Restore the stored region onto picPOS, because イベント設定 reads the
                                 ' region from picPOS and not from objEVT.
                                 picPOS.Left = objEVT.intLFT
@@ -418,11 +418,11 @@ Partial Public Class frmSET
         ' Commas are stripped because the scene name is stored inside comma-separated event
         ' records.
         strVAL(enm項目.シーン) = Replace(txtNAM.Text, ",", "")
-        strVAL(enm項目.位置) = hscMOV.Value
+        strVAL(enm項目.開始) = hscMOV.Value
         strVAL(enm項目.種類) = cmbTYP.SelectedIndex
-        strVAL(enm項目.繰返) = chkREN.Checked
-        strVAL(enm項目.AI) = cmbAIM.SelectedIndex
-        strVAL(enm項目.弾) = cmbBUL.SelectedIndex
+        strVAL(enm項目.連射) = chkREN.Checked
+        strVAL(enm項目.照準) = cmbAIM.SelectedIndex
+        strVAL(enm項目.弾丸) = cmbBUL.SelectedIndex
         For intR As Integer = 0 To lstSAV.Items.Count - 1
             With lstSAV.Items(intR)
                 ' The row being modified is not compared against itself.
@@ -608,18 +608,18 @@ Partial Public Class frmSET
         End If
         cmbEVT_ADD(Val(strTIM))
         If rdoEVT1.Checked Then
-            colEVT.Add(strTIM, イベント設定(enumイベント.移動, 0, 0, 0, strLST(0), "", ""))
+            colEVT.Add(strTIM, イベント設定(enmイベント.ジャンプ, 0, 0, 0, strLST(0), "", ""))
         ElseIf rdoEVT2.Checked Then
-            colEVT.Add(strTIM, イベント設定(enumイベント.切換, cmbCMD.SelectedIndex, 0, cmbTIM1.SelectedIndex, _
+            colEVT.Add(strTIM, イベント設定(enmイベント.入力, cmbCMD.SelectedIndex, 0, cmbTIM1.SelectedIndex, _
                                        strLST(0), strLST(1), ""))
         ElseIf rdoEVT3.Checked Then
-            colEVT.Add(strTIM, イベント設定(enumイベント.効果音, 0, cmbORD.SelectedIndex, cmbTIM2.SelectedIndex, _
+            colEVT.Add(strTIM, イベント設定(enmイベント.画像, 0, cmbORD.SelectedIndex, cmbTIM2.SelectedIndex, _
                                        strLST(0), "", txtPIC.Text))
         ElseIf rdoEVT4.Checked Then
-            colEVT.Add(strTIM, イベント設定(enumイベント.経過, 0, 0, 0, "", "", ""))
+            colEVT.Add(strTIM, イベント設定(enmイベント.終了, 0, 0, 0, "", "", ""))
         ElseIf rdoEVT5.Checked Then
             ' Music cmd is 1 when background music is checked, otherwise 0.
-            colEVT.Add(strTIM, イベント設定(enumイベント.音楽, IIf(chkBGM.Checked, 1, 0), 0, 0, "", "", txtMUS.Text))
+            colEVT.Add(strTIM, イベント設定(enmイベント.音楽, IIf(chkBGM.Checked, 1, 0), 0, 0, "", "", txtMUS.Text))
         End If
         colSCN.Add(lblSCN.Text, colEVT)
         bol更新 = False

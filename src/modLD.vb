@@ -37,6 +37,14 @@ Module modLD
         弾丸 = 7
     End Enum
 
+    Public Enum enmイベント
+        ジャンプ = 1
+        入力 = 2
+        画像 = 3
+        終了 = 4
+        音楽 = 5
+    End Enum
+
     Public Enum enmファイル
         設定 = 0
         動画 = 1
@@ -199,8 +207,7 @@ Module modLD
 
         If objDLG.ShowDialog() = DialogResult.OK Then
             strFLE = objDLG.FileName
-            ' This holds the full path of the chosen file, not only its folder.
-            strフォルダ = strFLE
+            strフォルダ = Path.GetDirectoryName(strFLE)
 
             FILE_DLG = True
         End If
