@@ -6,7 +6,9 @@ Public Class frmADJ
     '// unction　：ｷｬﾝｾﾙボタン押されたとき()
     '// ※※※※※※※※※※※※※※※※※※※※
     Private Sub btnCAN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCAN.Click
-        ' Cancel disposes the form outright, leaving intSEL as it was.
+        ' Cancel disposes the form, leaving intSEL as it was. Closing it first ends the dialog
+        ' so that its owner is enabled again.
+        Me.Close()
         MyBase.Dispose()
     End Sub
 

@@ -354,8 +354,10 @@ Partial Public Class frmSET
             If Not colSCN.Contains(strSCN) Then Continue For
             bolCNG = False
             colEVT = colSCN(strSCN)
+            ' 値を書き換えるとキーの順が変わることがあるので、先にキーを写しておく
+            Dim arlKEY As New ArrayList(colEVT.Keys)
             For intROW_2 As Integer = colEVT.Count - 1 To 0 Step -1
-                strSET = colEVT.Keys.Cast(Of Object)()(intROW_2)
+                strSET = arlKEY(intROW_2)
                 objEVT = イベント取得(colEVT, strSET)
                 Select Case objEVT.intTYP
                     Case enmイベント.ジャンプ, enmイベント.入力

@@ -788,7 +788,9 @@ Partial Public Class frmSET
 
         リスト更新()
 
-        ' frmADJ is disposed once the shift has been applied.
+        ' frmADJ is disposed once the shift has been applied. Closing it first ends the dialog
+        ' so that this form is enabled again.
+        frmADJ.Close()
         frmADJ.Dispose()
     End Sub
 End Class

@@ -435,41 +435,49 @@ Partial Class frmSET
         '
         'clhORD
         '
+        Me.clhORD.Name = "clhORD"
         Me.clhORD.Text = "ソート"
         Me.clhORD.Width = 0
         '
         'clhSCN
         '
+        Me.clhSCN.Name = "clhSCN"
         Me.clhSCN.Text = "シーン名"
         Me.clhSCN.Width = 80
         '
         'clhFRM
         '
+        Me.clhFRM.Name = "clhFRM"
         Me.clhFRM.Text = "開始"
         Me.clhFRM.Width = 56
         '
         'clhTYP
         '
+        Me.clhTYP.Name = "clhTYP"
         Me.clhTYP.Text = "種類"
         Me.clhTYP.Width = 36
         '
         'clhTO
         '
+        Me.clhTO.Name = "clhTO"
         Me.clhTO.Text = "終了"
         Me.clhTO.Width = 56
         '
         'clhREN
         '
+        Me.clhREN.Name = "clhREN"
         Me.clhREN.Text = "連射"
         Me.clhREN.Width = 36
         '
         'clhAIM
         '
+        Me.clhAIM.Name = "clhAIM"
         Me.clhAIM.Text = "照準"
         Me.clhAIM.Width = 36
         '
         'clhBUL
         '
+        Me.clhBUL.Name = "clhBUL"
         Me.clhBUL.Text = "弾"
         Me.clhBUL.Width = 30
         '

@@ -19,6 +19,8 @@ Module テスト共通
 
     Friend ReadOnly Property フォームSET As frmSET
         Get
+            ' プログラムと同じく、言語ファイルを読む frmLD が先にできる
+            Dim frmWRK As frmLD = フォームLD
             Return Global.VelteRex.My.MyProject.Forms.frmSET
         End Get
     End Property
