@@ -255,7 +255,7 @@ Partial Class frmSET
         '
         'picPOS
         '
-        Me.picPOS.BackColor = System.Drawing.Color.Transparent
+        Me.picPOS.BackColor = System.Drawing.Color.White
         Me.picPOS.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.picPOS.Location = New System.Drawing.Point(0, 0)
         Me.picPOS.Name = "picPOS"
@@ -284,7 +284,7 @@ Partial Class frmSET
         '
         Me.btnMOV01.Location = New System.Drawing.Point(6, 514)
         Me.btnMOV01.Name = "btnMOV01"
-        Me.btnMOV01.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV01.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV01.TabIndex = 8
         Me.btnMOV01.Text = ""
         Me.btnMOV01.UseVisualStyleBackColor = True
@@ -293,7 +293,7 @@ Partial Class frmSET
         '
         Me.btnMOV02.Location = New System.Drawing.Point(54, 514)
         Me.btnMOV02.Name = "btnMOV02"
-        Me.btnMOV02.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV02.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV02.TabIndex = 9
         Me.btnMOV02.Text = ""
         Me.btnMOV02.UseVisualStyleBackColor = True
@@ -302,7 +302,7 @@ Partial Class frmSET
         '
         Me.btnMOV03.Location = New System.Drawing.Point(102, 514)
         Me.btnMOV03.Name = "btnMOV03"
-        Me.btnMOV03.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV03.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV03.TabIndex = 10
         Me.btnMOV03.Text = ""
         Me.btnMOV03.UseVisualStyleBackColor = True
@@ -311,7 +311,7 @@ Partial Class frmSET
         '
         Me.btnMOV04.Location = New System.Drawing.Point(150, 514)
         Me.btnMOV04.Name = "btnMOV04"
-        Me.btnMOV04.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV04.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV04.TabIndex = 11
         Me.btnMOV04.Text = ""
         Me.btnMOV04.UseVisualStyleBackColor = True
@@ -320,7 +320,7 @@ Partial Class frmSET
         '
         Me.btnMOV05.Location = New System.Drawing.Point(314, 514)
         Me.btnMOV05.Name = "btnMOV05"
-        Me.btnMOV05.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV05.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV05.TabIndex = 12
         Me.btnMOV05.Text = ""
         Me.btnMOV05.UseVisualStyleBackColor = True
@@ -329,7 +329,7 @@ Partial Class frmSET
         '
         Me.btnMOV06.Location = New System.Drawing.Point(362, 514)
         Me.btnMOV06.Name = "btnMOV06"
-        Me.btnMOV06.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV06.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV06.TabIndex = 13
         Me.btnMOV06.Text = ""
         Me.btnMOV06.UseVisualStyleBackColor = True
@@ -338,7 +338,7 @@ Partial Class frmSET
         '
         Me.btnMOV07.Location = New System.Drawing.Point(410, 514)
         Me.btnMOV07.Name = "btnMOV07"
-        Me.btnMOV07.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV07.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV07.TabIndex = 14
         Me.btnMOV07.Text = ""
         Me.btnMOV07.UseVisualStyleBackColor = True
@@ -347,7 +347,7 @@ Partial Class frmSET
         '
         Me.btnMOV08.Location = New System.Drawing.Point(458, 514)
         Me.btnMOV08.Name = "btnMOV08"
-        Me.btnMOV08.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV08.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV08.TabIndex = 15
         Me.btnMOV08.Text = ""
         Me.btnMOV08.UseVisualStyleBackColor = True
@@ -356,7 +356,7 @@ Partial Class frmSET
         '
         Me.btnPLY01.Location = New System.Drawing.Point(200, 514)
         Me.btnPLY01.Name = "btnPLY01"
-        Me.btnPLY01.Size = New System.Drawing.Size(54, 34)
+        Me.btnPLY01.Size = New System.Drawing.Size(54, 40)
         Me.btnPLY01.TabIndex = 16
         Me.btnPLY01.Text = "再生"
         Me.btnPLY01.UseVisualStyleBackColor = True
@@ -365,7 +365,7 @@ Partial Class frmSET
         '
         Me.btnSTP01.Location = New System.Drawing.Point(256, 514)
         Me.btnSTP01.Name = "btnSTP01"
-        Me.btnSTP01.Size = New System.Drawing.Size(54, 34)
+        Me.btnSTP01.Size = New System.Drawing.Size(54, 40)
         Me.btnSTP01.TabIndex = 17
         Me.btnSTP01.Text = "停止"
         Me.btnSTP01.UseVisualStyleBackColor = True
@@ -373,16 +373,16 @@ Partial Class frmSET
         'lblNOW
         '
         Me.lblNOW.TextAlign = System.Drawing.ContentAlignment.TopRight
-        Me.lblNOW.Location = New System.Drawing.Point(508, 524)
+        Me.lblNOW.Location = New System.Drawing.Point(508, 526)
         Me.lblNOW.Name = "lblNOW"
-        Me.lblNOW.Size = New System.Drawing.Size(60, 12)
+        Me.lblNOW.Size = New System.Drawing.Size(60, 16)
         Me.lblNOW.TabIndex = 18
         Me.lblNOW.Text = "0"
         '
         'lblMSEC
         '
         Me.lblMSEC.AutoSize = True
-        Me.lblMSEC.Location = New System.Drawing.Point(570, 524)
+        Me.lblMSEC.Location = New System.Drawing.Point(570, 526)
         Me.lblMSEC.Name = "lblMSEC"
         Me.lblMSEC.TabIndex = 19
         Me.lblMSEC.Text = "/"
@@ -390,9 +390,9 @@ Partial Class frmSET
         'lblALL
         '
         Me.lblALL.TextAlign = System.Drawing.ContentAlignment.TopRight
-        Me.lblALL.Location = New System.Drawing.Point(580, 524)
+        Me.lblALL.Location = New System.Drawing.Point(580, 526)
         Me.lblALL.Name = "lblALL"
-        Me.lblALL.Size = New System.Drawing.Size(60, 12)
+        Me.lblALL.Size = New System.Drawing.Size(60, 16)
         Me.lblALL.TabIndex = 20
         Me.lblALL.Text = "0"
         '
@@ -413,9 +413,9 @@ Partial Class frmSET
         '
         'btnFLE
         '
-        Me.btnFLE.Location = New System.Drawing.Point(958, 23)
+        Me.btnFLE.Location = New System.Drawing.Point(958, 22)
         Me.btnFLE.Name = "btnFLE"
-        Me.btnFLE.Size = New System.Drawing.Size(28, 21)
+        Me.btnFLE.Size = New System.Drawing.Size(28, 23)
         Me.btnFLE.TabIndex = 23
         Me.btnFLE.Text = "..."
         Me.btnFLE.UseVisualStyleBackColor = True
@@ -443,7 +443,7 @@ Partial Class frmSET
         '
         Me.clhSCN.Name = "clhSCN"
         Me.clhSCN.Text = "シーン名"
-        Me.clhSCN.Width = 80
+        Me.clhSCN.Width = 70
         '
         'clhFRM
         '
@@ -733,7 +733,7 @@ Partial Class frmSET
         '
         Me.btnMOV09.Location = New System.Drawing.Point(6, 514)
         Me.btnMOV09.Name = "btnMOV09"
-        Me.btnMOV09.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV09.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV09.TabIndex = 51
         Me.btnMOV09.Text = ""
         Me.btnMOV09.UseVisualStyleBackColor = True
@@ -742,7 +742,7 @@ Partial Class frmSET
         '
         Me.btnMOV10.Location = New System.Drawing.Point(54, 514)
         Me.btnMOV10.Name = "btnMOV10"
-        Me.btnMOV10.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV10.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV10.TabIndex = 52
         Me.btnMOV10.Text = ""
         Me.btnMOV10.UseVisualStyleBackColor = True
@@ -751,7 +751,7 @@ Partial Class frmSET
         '
         Me.btnMOV11.Location = New System.Drawing.Point(102, 514)
         Me.btnMOV11.Name = "btnMOV11"
-        Me.btnMOV11.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV11.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV11.TabIndex = 53
         Me.btnMOV11.Text = ""
         Me.btnMOV11.UseVisualStyleBackColor = True
@@ -760,7 +760,7 @@ Partial Class frmSET
         '
         Me.btnMOV12.Location = New System.Drawing.Point(150, 514)
         Me.btnMOV12.Name = "btnMOV12"
-        Me.btnMOV12.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV12.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV12.TabIndex = 54
         Me.btnMOV12.Text = ""
         Me.btnMOV12.UseVisualStyleBackColor = True
@@ -769,7 +769,7 @@ Partial Class frmSET
         '
         Me.btnMOV13.Location = New System.Drawing.Point(314, 514)
         Me.btnMOV13.Name = "btnMOV13"
-        Me.btnMOV13.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV13.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV13.TabIndex = 55
         Me.btnMOV13.Text = ""
         Me.btnMOV13.UseVisualStyleBackColor = True
@@ -778,7 +778,7 @@ Partial Class frmSET
         '
         Me.btnMOV14.Location = New System.Drawing.Point(362, 514)
         Me.btnMOV14.Name = "btnMOV14"
-        Me.btnMOV14.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV14.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV14.TabIndex = 56
         Me.btnMOV14.Text = ""
         Me.btnMOV14.UseVisualStyleBackColor = True
@@ -787,7 +787,7 @@ Partial Class frmSET
         '
         Me.btnMOV15.Location = New System.Drawing.Point(410, 514)
         Me.btnMOV15.Name = "btnMOV15"
-        Me.btnMOV15.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV15.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV15.TabIndex = 57
         Me.btnMOV15.Text = ""
         Me.btnMOV15.UseVisualStyleBackColor = True
@@ -796,7 +796,7 @@ Partial Class frmSET
         '
         Me.btnMOV16.Location = New System.Drawing.Point(458, 514)
         Me.btnMOV16.Name = "btnMOV16"
-        Me.btnMOV16.Size = New System.Drawing.Size(46, 34)
+        Me.btnMOV16.Size = New System.Drawing.Size(46, 40)
         Me.btnMOV16.TabIndex = 58
         Me.btnMOV16.Text = ""
         Me.btnMOV16.UseVisualStyleBackColor = True
@@ -805,7 +805,7 @@ Partial Class frmSET
         '
         Me.btnPLY02.Location = New System.Drawing.Point(200, 514)
         Me.btnPLY02.Name = "btnPLY02"
-        Me.btnPLY02.Size = New System.Drawing.Size(54, 34)
+        Me.btnPLY02.Size = New System.Drawing.Size(54, 40)
         Me.btnPLY02.TabIndex = 59
         Me.btnPLY02.Text = "再生"
         Me.btnPLY02.UseVisualStyleBackColor = True
@@ -814,7 +814,7 @@ Partial Class frmSET
         '
         Me.btnSTP02.Location = New System.Drawing.Point(256, 514)
         Me.btnSTP02.Name = "btnSTP02"
-        Me.btnSTP02.Size = New System.Drawing.Size(54, 34)
+        Me.btnSTP02.Size = New System.Drawing.Size(54, 40)
         Me.btnSTP02.TabIndex = 60
         Me.btnSTP02.Text = "停止"
         Me.btnSTP02.UseVisualStyleBackColor = True
@@ -822,9 +822,9 @@ Partial Class frmSET
         'lblSCN
         '
         Me.lblSCN.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.lblSCN.AutoSize = True
         Me.lblSCN.Location = New System.Drawing.Point(654, 8)
         Me.lblSCN.Name = "lblSCN"
-        Me.lblSCN.Size = New System.Drawing.Size(200, 14)
         Me.lblSCN.TabIndex = 61
         Me.lblSCN.Text = "シーン"
         '
@@ -1033,9 +1033,9 @@ Partial Class frmSET
         '
         'btnPIC
         '
-        Me.btnPIC.Location = New System.Drawing.Point(296, 213)
+        Me.btnPIC.Location = New System.Drawing.Point(296, 212)
         Me.btnPIC.Name = "btnPIC"
-        Me.btnPIC.Size = New System.Drawing.Size(28, 21)
+        Me.btnPIC.Size = New System.Drawing.Size(28, 23)
         Me.btnPIC.TabIndex = 81
         Me.btnPIC.Text = "..."
         Me.btnPIC.UseVisualStyleBackColor = True
@@ -1103,9 +1103,9 @@ Partial Class frmSET
         '
         'btnMUS
         '
-        Me.btnMUS.Location = New System.Drawing.Point(296, 291)
+        Me.btnMUS.Location = New System.Drawing.Point(296, 290)
         Me.btnMUS.Name = "btnMUS"
-        Me.btnMUS.Size = New System.Drawing.Size(28, 21)
+        Me.btnMUS.Size = New System.Drawing.Size(28, 23)
         Me.btnMUS.TabIndex = 89
         Me.btnMUS.Text = "..."
         Me.btnMUS.UseVisualStyleBackColor = True
@@ -1213,8 +1213,7 @@ Partial Class frmSET
         '
         'frmSET
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1000, 617)
         Me.Controls.Add(Me.tabSET)
         Me.Controls.Add(Me.mstMNU)
