@@ -89,9 +89,9 @@ Partial Public Class frmSET
             strNAM = IO.Path.GetFileName(strFLE)
 
             If CHK_PATH(strPTH & "\" & strNAM) Then
-                txtWRK.Text = strPTH & "\" & strNAM
+                txtWRK.Text = IO.Path.Combine(strPTH, strNAM)
             ElseIf CHK_PATH(strパス & "\" & strNAM) Then
-                txtWRK.Text = strパス & "\" & strNAM
+                txtWRK.Text = IO.Path.Combine(strパス, strNAM)
             End If
         End If
     End Sub

@@ -262,6 +262,7 @@ Partial Class frmSET
         Me.picPOS.Size = New System.Drawing.Size(100, 100)
         Me.picPOS.TabIndex = 5
         Me.picPOS.TabStop = False
+        Me.picPOS.WaitOnLoad = True
         '
         'picMOV
         '

@@ -194,6 +194,22 @@ Public Class 設定テスト
     End Sub
 
     <Fact>
+    Public Sub 画像イベントは設定ファイルの横の画像を表示する()
+        Dim strDAT As String = 編集開始(strHED, "2;a;0;0;False;0;0", "3;a;2300;3,0,1,9,,,220|200|200|60,banner.png")
+        Dim strPNG As String = Path.Combine(Path.GetDirectoryName(strDAT), "banner.png")
+        Using bmpWRK As New Bitmap(20, 10)
+            bmpWRK.Save(strPNG, Imaging.ImageFormat.Png)
+        End Using
+
+        行選択("a")
+        クリック(フォームSET, "btnEVT_Click")
+        フォームSET.cmbEVT.Text = "2300"
+        Assert.True(フォームSET.rdoEVT3.Checked)
+        Assert.Equal(strPNG, フォームSET.txtPIC.Text)
+        Assert.Equal(New Size(20, 10), フォームSET.picPOS.Image.Size)
+    End Sub
+
+    <Fact>
     Public Sub 時間調整は選んだシーンと以降をイベントごとずらす()
         編集開始(strHED, "2;a;0;0;False;0;0", "2;b;3000;0;False;0;0", "2;c;6000;0;False;0;0",
               "3;b;3100;1,0,0,0,a,,0|0|0|0,", "3;c;6500;4,0,0,0,,,0|0|0|0,")
