@@ -516,7 +516,7 @@ Public Class frmLD
                         If (colIMG.Contains(typEVT.strFLE) = False) AndAlso _
                             File_Check(strDIR, typEVT.strFLE, strWRK) Then
                             fleIMG = New IO.FileStream(strWRK, IO.FileMode.Open, IO.FileAccess.Read)
-                            colIMG.Add(typEVT.strFLE, Image.FromStream(fleIMG))
+                            colIMG.Add(typEVT.strFLE, New Bitmap(Image.FromStream(fleIMG)))
                             fleIMG.Close()
                         End If
                     End If
@@ -524,7 +524,8 @@ Public Class frmLD
                     If typEVT.intTYP = enmイベント.音楽 Then
                         If colMUS.Contains(typEVT.strFLE) = False Then
                             ' An empty file name is registered too, so a music event with no file
-                            ' can still be looked up.
+                            ' can still be looked up. It opens no file.
+                            strWRK = ""
                             If typEVT.strFLE = "" OrElse File_Check(strDIR, typEVT.strFLE, strWRK) Then
                                 objMUS = New clsMUS
                                 objMUS.MUSIC = strWRK
@@ -589,7 +590,7 @@ Public Class frmLD
     Private Sub imgCMD_Set(ByVal intIDX As Integer, ByVal strPTH As String)
         Dim fleIMG As System.IO.FileStream
         fleIMG = New IO.FileStream(strPTH, IO.FileMode.Open, IO.FileAccess.Read)
-        imgCMD(intIDX) = Image.FromStream(fleIMG)
+        imgCMD(intIDX) = New Bitmap(Image.FromStream(fleIMG))
         fleIMG.Close()
     End Sub
     Private Sub SetSOUND(ByRef plyWK As Media.SoundPlayer, ByVal strDIR As String, ByVal strWAV As String)
@@ -660,7 +661,7 @@ Public Class frmLD
                 colONG.RemoveAt(I)
                 If typONG.bolBGM = True And typONG.strFLE = "" Then
                     BGM停止()
-                Else
+                ElseIf colMUS.Contains(typONG.strFLE) Then
                     CType(colMUS(typONG.strFLE), clsMUS).PLAY()
                     If typONG.bolBGM Then
                         strBGM = typONG.strFLE
@@ -722,11 +723,11 @@ Public Class frmLD
     ' シーン移動
     Private Function シーン移動(ByVal strSCN As String) As Boolean
         ' Moving to a scene resets the input cooldown.
-        typPAD.intTIM = 0
         Dim I As Integer = CHK_SCENE(strSCN)
         If I = -1 Then
             Return False
         End If
+        typPAD.intTIM = 0
 
         ' Leaving a title scene for a different scene starts a new game with the score at 0.
         If typINF.intTYP = enmシーン種類.タイトル And typINF.strSCN <> strSCN Then
@@ -876,10 +877,12 @@ Public Class frmLD
                     ' hints.
                     typPIC.intORD = typEVT.intORD + 1
 
-                    typPIC.imgPIC = colIMG(typEVT.strFLE)
-                    typPIC.intWID = typPIC.imgPIC.Width
-                    typPIC.intHIG = typPIC.imgPIC.Height
-                    typPIC.bolVIS = True
+                    If colIMG.Contains(typEVT.strFLE) Then
+                        typPIC.imgPIC = colIMG(typEVT.strFLE)
+                        typPIC.intWID = typPIC.imgPIC.Width
+                        typPIC.intHIG = typPIC.imgPIC.Height
+                        typPIC.bolVIS = True
+                    End If
 
                 Case enmイベント.終了
                     colZAN.Add(typEVT.decKEY)

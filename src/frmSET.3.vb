@@ -706,6 +706,7 @@ Partial Public Class frmSET
             frmADJ.lblNAM.Text = itmWRK.SubItems(1).Text
             itmWRK = Nothing
 
+            RemoveHandler frmADJ.btnOK.Click, AddressOf btnOK_Click
             AddHandler frmADJ.btnOK.Click, AddressOf btnOK_Click
             frmADJ.ShowDialog(Me)
         End If

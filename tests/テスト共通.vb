@@ -121,8 +121,8 @@ Module テスト共通
     End Function
 
     ''' <summary>
-    ''' 操作の間に新しく表示されたフォームに応答する。応答が無ければ閉じ、メッセージボックスなら
-    ''' その文を返す。
+    ''' 操作の間に新しく表示されたフォームに応答する。応答が無ければ表示されるたびに閉じ、
+    ''' メッセージボックスなら最後の文を返す。
     ''' </summary>
     Friend Function 応答(ByVal subOPE As Action, Optional ByVal subRES As Action(Of Form) = Nothing) As String
         Dim strMSG As String = ""
@@ -133,8 +133,8 @@ Module テスト共通
             Sub()
                 For Each frmWRK As Form In New ArrayList(Application.OpenForms)
                     If colOLD.Contains(frmWRK) OrElse Not frmWRK.Visible Then Continue For
-                    timWRK.Stop()
                     If subRES IsNot Nothing Then
+                        timWRK.Stop()
                         subRES(frmWRK)
                     Else
                         Dim fldMSG As FieldInfo = frmWRK.GetType().GetField("msgbox_text", bndALL)

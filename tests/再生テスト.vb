@@ -198,6 +198,23 @@ Public Class 再生テスト
     End Sub
 
     <Fact>
+    Public Sub 見つからない画像と音楽は出さず空の音楽は前のファイルを鳴らさない()
+        Dim strDAT As String = 設定作成(strHED, "2;s1;0;0;False;0;0", "2;s2;5000;0;False;0;0", "2;s3;10000;0;False;0;0",
+                                      "3;s1;100;3,0,1,1,,,20|30|0|0,none.png", "3;s1;200;5,0,0,0,,,0|0|0|0,none.wav",
+                                      "3;s2;5000;5,0,0,0,,,0|0|0|0,bgm.wav", "3;s3;10100;5,0,0,0,,,0|0|0|0,")
+        WAV作成(Path.Combine(Path.GetDirectoryName(strDAT), "bgm.wav"), 1000)
+        Assert.StartsWith("ファイルが見つかりません", 応答(Sub() 開始(strDAT)))
+        時間(100)
+        時間(200)
+        Assert.Equal("s1", ゲーム("strSCN"))
+        Assert.Empty(値(フォームLD, "colPIC"))
+
+        呼出(フォームLD, "シーン移動", "s3")
+        時間(10100)
+        Assert.NotEqual("playing", MCI("status " & 値(値(フォームLD, "colMUS")(""), "strMUS") & " mode"))
+    End Sub
+
+    <Fact>
     Public Sub パッドはキーボードと同じに答える()
         開始(入力ゲーム("False", "0;2,2,0,1,ok,ng,0|0|0|0,"))
         時間(0)
