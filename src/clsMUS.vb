@@ -84,7 +84,7 @@ Public Class clsMUS
              Optional ByRef strMSG As String = "") As Boolean
 
         Dim rv As Boolean
-        Dim poz As Integer
+        Dim intPOS As Integer
 
         strMSG = Space(500)
 
@@ -95,10 +95,10 @@ Public Class clsMUS
         Else
             rv = mciSendString(cmdString, strMSG, Len(strMSG), ctrMUS.Handle)
             ' The reply is cut at its first null so callers see no padding.
-            poz = InStr(strMSG, Chr(0))
+            intPOS = InStr(strMSG, Chr(0))
 
-            If poz > 0 Then
-                strMSG = Mid(strMSG, 1, poz - 1)
+            If intPOS > 0 Then
+                strMSG = Mid(strMSG, 1, intPOS - 1)
             End If
             SendString = rv
         End If

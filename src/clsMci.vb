@@ -17,7 +17,7 @@ Public Class clsMCI
     Private Structure INFO
         Public lngX As Integer
         Public lngY As Integer
-        Public lngMAX As Decimal
+        Public decMAX As Decimal
     End Structure
     Private Declare Function mciSendString _
             Lib "winmm.dll" _
@@ -42,7 +42,7 @@ Public Class clsMCI
     Public ReadOnly Property MAX() As Integer
         Get
             ' Length read at OpenFile, rounded to whole milliseconds.
-            Return CInt(typINF.lngMAX)
+            Return CInt(typINF.decMAX)
         End Get
     End Property
 
@@ -149,7 +149,7 @@ Public Class clsMCI
         End If
 
         Call SendString("status " & strMOV & " length", strRTN)
-        typINF.lngMAX = Val(strRTN)
+        typINF.decMAX = Val(strRTN)
         bolOPN = True
         ' Fits the picture to the control as soon as the source size is known.
         Call Resize()
@@ -168,8 +168,8 @@ Public Class clsMCI
     ''' size.
     ''' </summary>
     Public Sub Resize()
-        Dim siz2, siz1 As SIZ
-        Dim dbl比 As Decimal
+        Dim sizDSP, sizPOS As SIZ
+        Dim dec比 As Decimal
 
         ' Before a file is open there is no source size to fit.
         If Not bolOPN Then Exit Sub
@@ -179,55 +179,55 @@ Public Class clsMCI
                 ' A zero source size gives ratio 0 and a zero-sized picture instead of a division
                 ' by zero.
                 If typINF.lngY = 0 Then
-                    dbl比 = 0
+                    dec比 = 0
                 Else
-                    dbl比 = typINF.lngX / typINF.lngY
+                    dec比 = typINF.lngX / typINF.lngY
                 End If
 
-                siz2.lngY = .Height
-                siz2.lngX = siz2.lngY * dbl比
+                sizDSP.lngY = .Height
+                sizDSP.lngX = sizDSP.lngY * dec比
                 ' The height-first fit came out too wide, so both sides shrink by the same factor.
-                If siz2.lngX > .Width Then  '幅が大きい場合
-                    dbl比 = .Width / siz2.lngX
-                    siz2.lngY = siz2.lngY * dbl比
-                    siz2.lngX = siz2.lngX * dbl比
+                If sizDSP.lngX > .Width Then  '幅が大きい場合
+                    dec比 = .Width / sizDSP.lngX
+                    sizDSP.lngY = sizDSP.lngY * dec比
+                    sizDSP.lngX = sizDSP.lngX * dec比
                 End If
 
             Else
                 If typINF.lngX = 0 Then
-                    dbl比 = 0
+                    dec比 = 0
                 Else
-                    dbl比 = typINF.lngY / typINF.lngX
+                    dec比 = typINF.lngY / typINF.lngX
                 End If
-                siz2.lngX = .Width
-                siz2.lngY = siz2.lngX * dbl比
-                If siz2.lngY > .Height Then
-                    dbl比 = .Height / siz2.lngY
-                    siz2.lngY = siz2.lngY * dbl比
-                    siz2.lngX = siz2.lngX * dbl比
+                sizDSP.lngX = .Width
+                sizDSP.lngY = sizDSP.lngX * dec比
+                If sizDSP.lngY > .Height Then
+                    dec比 = .Height / sizDSP.lngY
+                    sizDSP.lngY = sizDSP.lngY * dec比
+                    sizDSP.lngX = sizDSP.lngX * dec比
                 End If
             End If
 
-            siz1.lngX = (.Width - siz2.lngX) / 2
-            siz1.lngY = (.Height - siz2.lngY) / 2
+            sizPOS.lngX = (.Width - sizDSP.lngX) / 2
+            sizPOS.lngY = (.Height - sizDSP.lngY) / 2
 
             ' STRETCH relates displayed pixels to source pixels, and is zero when the source
             ' height is unknown.
             If typINF.lngY = 0 Then
                 dec伸縮 = 0
             Else
-                dec伸縮 = siz2.lngY / typINF.lngY
+                dec伸縮 = sizDSP.lngY / typINF.lngY
             End If
         End With
 
         Call SendString("put " & strMOV & " destination at " & _
-                             siz1.lngX & " " & _
-                             siz1.lngY & " " & _
-                             siz2.lngX & " " & _
-                             siz2.lngY)
+                             sizPOS.lngX & " " & _
+                             sizPOS.lngY & " " & _
+                             sizDSP.lngX & " " & _
+                             sizDSP.lngY)
 
-        lngLEFT = siz1.lngX
-        lngTOP = siz1.lngY
+        lngLEFT = sizPOS.lngX
+        lngTOP = sizPOS.lngY
 
     End Sub
 

@@ -178,7 +178,7 @@ Public Class clsPAD
 
     Private Function PadCHECK() As Boolean
         Dim i, k As Integer
-        Dim l As Integer
+        Dim intBIT As Integer
 
         ' -1 marks that the constructor found no usable pad.
         If typPAD.intNO = -1 Then
@@ -191,8 +191,8 @@ Public Class clsPAD
             For i = LBound(typPAD.bolBTN) To UBound(typPAD.bolBTN)
                 ' Slot i takes bit i of wButtons: wButtons = 5 (binary 101) sets slots 0 and 2 and
                 ' clears slot 1.
-                l = 2 ^ k
-                typPAD.bolBTN(i) = (typINFO.wButtons And l) = l
+                intBIT = 2 ^ k
+                typPAD.bolBTN(i) = (typINFO.wButtons And intBIT) = intBIT
                 k = k + 1
             Next
             PadCHECK = True

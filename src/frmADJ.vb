@@ -3,7 +3,7 @@ Public Class frmADJ
     '// ※※※※※※※※※※※※※※※※※※※※
     '// Enter　：ﾏ
     '// Return　：ﾏ
-    '// unction　：ｷｬﾝｾﾙボタン押されたとき()
+    '// Function　：ｷｬﾝｾﾙボタン押されたとき()
     '// ※※※※※※※※※※※※※※※※※※※※
     Private Sub btnCAN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCAN.Click
         ' Cancel disposes the form, leaving intSEL as it was. Closing it first ends the dialog

@@ -363,10 +363,10 @@ Public Class frmLD
         strBGM = ""
 
         Dim strNAM, strDIR As String
-        Dim colBMP As Hashtable
-        Dim colMID As Hashtable
+        Dim colSCN As Hashtable
+        Dim colWRK As Hashtable
 
-        Dim strFIL() As String = {"left.bmp", _
+        Dim strBMP() As String = {"left.bmp", _
                                   "up.bmp", _
                                   "right.bmp", _
                                   "down.bmp", _
@@ -423,8 +423,8 @@ Public Class frmLD
             End If
             ' Each command icon is looked for as bmp, then gif, then png in the settings folder.
             ' If none is found, the built-in image at the same index is used.
-            If CHK_PATH(strDIR & "\" & strFIL(intIDX)) Then
-                imgCMD_Set(intIDX, strDIR & "\" & strFIL(intIDX))
+            If CHK_PATH(strDIR & "\" & strBMP(intIDX)) Then
+                imgCMD_Set(intIDX, strDIR & "\" & strBMP(intIDX))
             ElseIf CHK_PATH(strDIR & "\" & strGIF(intIDX)) Then
                 imgCMD_Set(intIDX, strDIR & "\" & strGIF(intIDX))
             ElseIf CHK_PATH(strDIR & "\" & strPNG(intIDX)) Then
@@ -440,7 +440,7 @@ Public Class frmLD
         typGUN.intWID = imgCMD(11).Width
         typGUN.intHIG = imgCMD(11).Height
 
-        colBMP = frmSET.SCENE
+        colSCN = frmSET.SCENE
         typINF.bolMOS = False
         typINF.bolCMD = frmSET.chkCMD.Checked
         typINF.bolSCR = frmSET.chkSCR.Checked
@@ -501,16 +501,16 @@ Public Class frmLD
             colEVT(I) = New ArrayList
             strNAM = typINF.strSAV(I, 1)
 
-            If colBMP.Contains(strNAM) Then
-                colMID = colBMP(strNAM)
+            If colSCN.Contains(strNAM) Then
+                colWRK = colSCN(strNAM)
             Else
-                colMID = Nothing
+                colWRK = Nothing
             End If
 
-            If colMID Is Nothing = False Then
-                intSTT += colMID.Count
-                For J As Integer = 0 To colMID.Count - 1
-                    typEVT = イベント取得(colMID, colMID.Keys(J))
+            If colWRK Is Nothing = False Then
+                intSTT += colWRK.Count
+                For J As Integer = 0 To colWRK.Count - 1
+                    typEVT = イベント取得(colWRK, colWRK.Keys(J))
 
                     If typEVT.intTYP = enmイベント.画像 Then
                         If (colIMG.Contains(typEVT.strFLE) = False) AndAlso _
@@ -771,7 +771,7 @@ Public Class frmLD
         Return True
     End Function
     Private Sub シーン移動詳細(ByVal intSCN As Integer)
-        Dim clsEVT As ArrayList
+        Dim colBUF As ArrayList
         Dim typEVT As EVTINF
         Dim typJMP As JMPINF
         Dim typONG As ONGINF
@@ -781,8 +781,8 @@ Public Class frmLD
 
         Dim intSE1, intSE2 As Integer
 
-        clsEVT = colEVT(intSCN)
-        If clsEVT Is Nothing Then
+        colBUF = colEVT(intSCN)
+        If colBUF Is Nothing Then
             Exit Sub
         End If
 
@@ -793,11 +793,11 @@ Public Class frmLD
 
         ' The crosshair shows in aim mode 1 or whenever the scene has a crosshair input.
         typGUN.bolVIS = (typINF.intAIM = 1)
-        For I As Integer = 0 To clsEVT.Count - 1
+        For I As Integer = 0 To colBUF.Count - 1
             ' typPIC is reused from one event to the next. Only bolVIS is reset here, and the
             ' other fields are overwritten before use.
             typPIC.bolVIS = False
-            typEVT = clsEVT(I)
+            typEVT = colBUF(I)
             If typEVT.colSCN1.Count = 0 Then
                 intSE1 = -1
             Else

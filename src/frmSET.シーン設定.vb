@@ -37,17 +37,17 @@ Partial Public Class frmSET
         btnEVT_Click(sender, e)
     End Sub
     Private Sub btnEVT_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnEVT.Click
-        Dim ROW As Integer                      '選択行
+        Dim intROW As Integer                   '選択行
         Dim colEVT As New Hashtable()           'イベント一覧
-        ROW = 選択行(True)
-        If ROW = -1 Then
+        intROW = 選択行(True)
+        If intROW = -1 Then
             tabSET.SelectedIndex = 0
             Exit Sub
         End If
         ' Switching from tab 0 raises tabSET_SelectedIndexChanged, which calls this method again
         ' before the rest of it runs.
         tabSET.SelectedIndex = 1
-        With lstSAV.Items(ROW)
+        With lstSAV.Items(intROW)
             lblSCN.Text = .SubItems(1).Text
             hscEVT.Minimum = 0
             ' Widen the range to the whole movie first, so assigning the scene start cannot fall
@@ -68,9 +68,9 @@ Partial Public Class frmSET
         cmbEVT.Items.Clear()
         ' Hashtable keys come in no fixed order. cmbEVT_ADD puts the times back in ascending
         ' order.
-        For ROW = 0 To colEVT.Count - 1
-            cmbEVT_ADD(Val(colEVT.Keys.Cast(Of Object)()(ROW)))
-        Next ROW
+        For intROW = 0 To colEVT.Count - 1
+            cmbEVT_ADD(Val(colEVT.Keys.Cast(Of Object)()(intROW)))
+        Next intROW
         bol更新 = False
         rdoEVT1.Checked = True
         ' Start the time box at the scene's start.
@@ -202,23 +202,23 @@ Partial Public Class frmSET
     Public Function MOV_CHECK( _
                 ByVal strFLE As String) _
                 As Boolean
-        Dim strFLE1 As String
-        Dim strFLE2 As String
+        Dim strNAM As String
+        Dim strDIR As String
         MOV_CHECK = True
         If CHK_PATH(txtFLE.Text) Then Exit Function
-        strFLE1 = System.IO.Path.GetFileName(txtFLE.Text)
+        strNAM = System.IO.Path.GetFileName(txtFLE.Text)
         If CHK_PATH(strFLE) Then
-            strFLE2 = System.IO.Path.GetDirectoryName(strFLE)
+            strDIR = System.IO.Path.GetDirectoryName(strFLE)
         Else
-            strFLE2 = ""
+            strDIR = ""
         End If
-        If CHK_PATH(strFLE2 & "\" & strFLE1) Then
-            txtFLE.Text = strFLE2 & "\" & strFLE1
-        ElseIf CHK_PATH(strパス & "\" & strFLE1) Then
-            txtFLE.Text = strパス & "\" & strFLE1
+        If CHK_PATH(strDIR & "\" & strNAM) Then
+            txtFLE.Text = strDIR & "\" & strNAM
+        ElseIf CHK_PATH(strパス & "\" & strNAM) Then
+            txtFLE.Text = strパス & "\" & strNAM
         Else
             MOV_CHECK = False
-            MessageBox.Show(メッセージ取得("movieerr01", "動画が見つかりません。") & vbCrLf & strFLE1)
+            MessageBox.Show(メッセージ取得("movieerr01", "動画が見つかりません。") & vbCrLf & strNAM)
         End If
     End Function
 
@@ -248,7 +248,7 @@ Partial Public Class frmSET
     '//** シーン設定変更 **//
     Private Sub btnMOD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMOD.Click
         Dim intROW As Integer                   '選択行
-        Dim strNAM As String                    '古動画名
+        Dim strNAM As String                    '古シーン名
         Dim strSET() As String = _
                 {"", "", "", "", "", "", "", ""}
         Dim colEVT As New Hashtable             'イベント一覧
@@ -277,7 +277,7 @@ Partial Public Class frmSET
     '//** シーン設定削除 **//
     Private Sub btnDEL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDEL.Click
         Dim intROW As Integer                   '選択行
-        Dim strNAM As String                    '古動画名
+        Dim strNAM As String                    '古シーン名
         intROW = 選択行(True)
         If intROW = -1 Then Exit Sub
         strNAM = lstSAV.Items(intROW).SubItems(1).Text
@@ -339,10 +339,10 @@ Partial Public Class frmSET
                 ByVal strOLD As String, _
                 ByVal strNEW As String)
         Dim strSCN As String                    'シーン名
-        Dim strLFT As String                    'シーン名1
-        Dim strLFT_2 As String                  'シーン名2
+        Dim strSCN1 As String                   'シーン名1
+        Dim strSCN2 As String                   'シーン名2
         Dim bolCNG As Boolean                   '変更有
-        Dim strSET As String                    'イベント
+        Dim strKEY As String                    'イベント
         Dim objEVT As EVTINF                    'イベント情報
         Dim colEVT As Hashtable                 'イベント一覧
         If strOLD = strNEW Then Exit Sub
@@ -356,50 +356,50 @@ Partial Public Class frmSET
             colEVT = colSCN(strSCN)
             ' 値を書き換えるとキーの順が変わることがあるので、先にキーを写しておく
             Dim arlKEY As New ArrayList(colEVT.Keys)
-            For intROW_2 As Integer = colEVT.Count - 1 To 0 Step -1
-                strSET = arlKEY(intROW_2)
-                objEVT = イベント取得(colEVT, strSET)
+            For intEVT As Integer = colEVT.Count - 1 To 0 Step -1
+                strKEY = arlKEY(intEVT)
+                objEVT = イベント取得(colEVT, strKEY)
                 Select Case objEVT.intTYP
                     Case enmイベント.ジャンプ, enmイベント.入力
-                        Dim strFLE1 As String = ""
-                        Dim strFLE2 As String = ""
+                        Dim strLST1 As String = ""
+                        Dim strLST2 As String = ""
                         Dim bolCHK As Boolean = False
-                        For Each strLFT In objEVT.colSCN1
-                            If strLFT = strOLD Then
+                        For Each strSCN1 In objEVT.colSCN1
+                            If strSCN1 = strOLD Then
                                 bolCHK = True
-                                If strNEW <> "" Then strFLE1 &= "|" & strNEW
+                                If strNEW <> "" Then strLST1 &= "|" & strNEW
                             Else
-                                strFLE1 &= "|" & strLFT
+                                strLST1 &= "|" & strSCN1
                             End If
                         Next
-                        For Each strLFT_2 In objEVT.colSCN2
-                            If strLFT_2 = strOLD Then
+                        For Each strSCN2 In objEVT.colSCN2
+                            If strSCN2 = strOLD Then
                                 bolCHK = True
-                                If strNEW <> "" Then strFLE2 &= "|" & strNEW
+                                If strNEW <> "" Then strLST2 &= "|" & strNEW
                             Else
-                                strFLE2 &= "|" & strLFT_2
+                                strLST2 &= "|" & strSCN2
                             End If
                         Next
                         If bolCHK Then
                             bolCNG = True
                             ' A jump with no scene left, or a branch with both lists empty, is
                             ' removed rather than rewritten.
-                            If (objEVT.intTYP = enmイベント.ジャンプ And strFLE1 <> "") Or _
-                               (objEVT.intTYP = enmイベント.入力 And (strFLE1 & strFLE2) <> "") Then
+                            If (objEVT.intTYP = enmイベント.ジャンプ And strLST1 <> "") Or _
+                               (objEVT.intTYP = enmイベント.入力 And (strLST1 & strLST2) <> "") Then
                                 ' Restore the stored region onto picPOS, because イベント設定 reads the
                                 ' region from picPOS and not from objEVT.
                                 picPOS.Left = objEVT.intLFT
                                 picPOS.Top = objEVT.intTOP
                                 picPOS.Width = objEVT.intWID
                                 picPOS.Height = objEVT.intHIG
-                                colEVT(strSET) = イベント設定(objEVT.intTYP, objEVT.intCMD, objEVT.intORD, _
-                                                             objEVT.intTIM, Mid(strFLE1, 2), Mid(strFLE2, 2), objEVT.strFLE)
+                                colEVT(strKEY) = イベント設定(objEVT.intTYP, objEVT.intCMD, objEVT.intORD, _
+                                                             objEVT.intTIM, Mid(strLST1, 2), Mid(strLST2, 2), objEVT.strFLE)
                             Else
-                                colEVT.Remove(strSET)
+                                colEVT.Remove(strKEY)
                             End If
                         End If
                 End Select
-            Next intROW_2
+            Next intEVT
             If bolCNG Then colSCN(strSCN) = colEVT
         Next intROW
     End Sub
@@ -539,7 +539,7 @@ Partial Public Class frmSET
         イベント登録(False)
     End Sub
 
-    '//** シーン設定イベント更新 **//
+    '//** シーン設定イベント登録 **//
     Private Sub イベント登録( _
                 ByVal bolUPD As Boolean)
         Dim intROW As Integer                   '処理行

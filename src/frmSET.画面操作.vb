@@ -193,7 +193,6 @@ Partial Public Class frmSET
     End Sub
 
     Private Sub 設定保存(ByVal strFLE As String)
-        Dim colSCR As Hashtable
         Dim colEVT As Hashtable
 
         Dim strWRK As String
@@ -232,11 +231,11 @@ Partial Public Class frmSET
             For intCNT1 As Integer = 0 To colSCN.Count - 1
                 strSCN = CStr(colSCN.Keys(intCNT1))
 
-                colSCR = colSCN.Item(strSCN)
+                colEVT = colSCN.Item(strSCN)
 
-                For intCNT2 As Integer = 0 To colSCR.Count - 1
+                For intCNT2 As Integer = 0 To colEVT.Count - 1
 
-                    strEVT = CStr(colSCR.Keys(intCNT2))
+                    strEVT = CStr(colEVT.Keys(intCNT2))
 
                     strWRK = strWRK & "3" & vbTab
                     strWRK = strWRK & strSCN & vbTab
@@ -244,7 +243,7 @@ Partial Public Class frmSET
                     ' On load, lines are split on CRLF and fields on tabs. Scene names, event keys
                     ' and event text must contain neither, or the record will not load back the
                     ' same.
-                    strWRK = strWRK & colSCR.Item(strEVT) & vbCrLf
+                    strWRK = strWRK & colEVT.Item(strEVT) & vbCrLf
                 Next intCNT2
             Next intCNT1
 
@@ -257,7 +256,7 @@ Partial Public Class frmSET
         Dim strTXT() As String
         Dim strVAL() As String
 
-        Dim colSCR As Hashtable
+        Dim colEVT As Hashtable
 
         Dim intIDX As Integer
         Dim intOVR As Integer
@@ -285,11 +284,11 @@ Partial Public Class frmSET
 
         strTXT = Split(strWRK, vbCrLf)
 
-        For Each strVAL1 As String In strTXT
+        For Each strREC As String In strTXT
             ' Three tabs are appended so every line splits into at least four fields. A blank line
             ' gives Val("") = 0 and matches no record type. Fields past index 3 still have to be
             ' present in the line itself.
-            strVAL = Split(strVAL1 & vbTab & vbTab & vbTab, vbTab)
+            strVAL = Split(strREC & vbTab & vbTab & vbTab, vbTab)
 
             Select Case Val(strVAL(0))
                 Case 1
@@ -335,17 +334,17 @@ Partial Public Class frmSET
                     'SCN-EVT
                     If colSCN.Contains(strVAL(1)) Then
                         '存在する場合
-                        colSCR = colSCN.Item(strVAL(1))
+                        colEVT = colSCN.Item(strVAL(1))
                         ' A scene and event key that appear twice in the file make Add throw. No
                         ' handler here catches it, so 設定読込 ends with the lists only partly filled.
-                        colSCR.Add(CStr(strVAL(2)), strVAL(3))
+                        colEVT.Add(CStr(strVAL(2)), strVAL(3))
                         colSCN.Remove(strVAL(1))
-                        colSCN.Add(strVAL(1), colSCR)
+                        colSCN.Add(strVAL(1), colEVT)
                     Else
                         '存在しない場合
-                        colSCR = New Hashtable()
-                        colSCR.Add(CStr(strVAL(2)), strVAL(3))
-                        colSCN.Add(strVAL(1), colSCR)
+                        colEVT = New Hashtable()
+                        colEVT.Add(CStr(strVAL(2)), strVAL(3))
+                        colSCN.Add(strVAL(1), colEVT)
                     End If
             End Select
         Next
