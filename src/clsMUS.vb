@@ -17,11 +17,6 @@ Public Class clsMUS
         ByVal hwndCallback As IntPtr) _
     As Integer
 
-    Public Sub New()
-
-
-    End Sub
-
     Public WriteOnly Property MUSIC() As String
         Set(ByVal value As String)
             strMUSIC = value
@@ -83,7 +78,6 @@ Public Class clsMUS
     Private Function SendString(ByVal cmdString As String, _
              Optional ByRef strMSG As String = "") As Boolean
 
-        Dim rv As Boolean
         Dim intPOS As Integer
 
         strMSG = Space(500)
@@ -93,14 +87,13 @@ Public Class clsMUS
 
             SendString = False
         Else
-            rv = mciSendString(cmdString, strMSG, Len(strMSG), ctrMUS.Handle)
+            SendString = mciSendString(cmdString, strMSG, Len(strMSG), ctrMUS.Handle)
             ' The reply is cut at its first null so callers see no padding.
             intPOS = InStr(strMSG, Chr(0))
 
             If intPOS > 0 Then
                 strMSG = Mid(strMSG, 1, intPOS - 1)
             End If
-            SendString = rv
         End If
     End Function
 

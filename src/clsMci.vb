@@ -245,9 +245,4 @@ Public Class clsMCI
             SendString = mciSendString(cmdString, strMSG, Len(strMSG), ctrMOV.Handle)
         End If
     End Function
-
-    Public Sub New()
-
-
-    End Sub
 End Class

@@ -177,7 +177,7 @@ Public Class clsPAD
     End Property
 
     Private Function PadCHECK() As Boolean
-        Dim i, k As Integer
+        Dim i As Integer
         Dim intBIT As Integer
 
         ' -1 marks that the constructor found no usable pad.
@@ -191,9 +191,8 @@ Public Class clsPAD
             For i = LBound(typPAD.bolBTN) To UBound(typPAD.bolBTN)
                 ' Slot i takes bit i of wButtons: wButtons = 5 (binary 101) sets slots 0 and 2 and
                 ' clears slot 1.
-                intBIT = 2 ^ k
+                intBIT = 2 ^ i
                 typPAD.bolBTN(i) = (typINFO.wButtons And intBIT) = intBIT
-                k = k + 1
             Next
             PadCHECK = True
         Else

@@ -346,7 +346,6 @@ Partial Public Class frmSET
         Dim objEVT As EVTINF                    'イベント情報
         Dim colEVT As Hashtable                 'イベント一覧
         If strOLD = strNEW Then Exit Sub
-        colEVT = New Hashtable()
         ' A rename or delete is carried into every jump and branch event of every scene. strNEW =
         ' "" means the old name is dropped from the scene lists.
         For intROW As Integer = lstSAV.Items.Count - 1 To 0 Step -1
@@ -629,7 +628,7 @@ Partial Public Class frmSET
 
     Private Function イベント設定( _
                 ByVal intTYP As Integer, _
-                ByVal intCMD As String, _
+                ByVal intCMD As Integer, _
                 ByVal intORD As Integer, _
                 ByVal intTIM As Integer, _
                 ByVal strSCN1 As String, _

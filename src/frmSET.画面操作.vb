@@ -319,17 +319,17 @@ Partial Public Class frmSET
                     ' equal width; otherwise "900" sorts after "1000".
                     lstSAV.Items.Insert(intIDX, Format(Val(strVAL(2)), strFMT))
 
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(1)))
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(2)))
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(3)))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(1))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(2))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(3))
                     ' Subitem 4 is not stored in the file, so it loads empty, and file fields 4 to
                     ' 6 go to subitems 5 to 7.
                     lstSAV.Items.Item(intIDX).SubItems.Add("")
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(4)))
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(5)))
-                    lstSAV.Items.Item(intIDX).SubItems.Add(CStr(strVAL(6)))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(4))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(5))
+                    lstSAV.Items.Item(intIDX).SubItems.Add(strVAL(6))
 
-                    cmbOVR.Items.Add(CStr(strVAL(1)))
+                    cmbOVR.Items.Add(strVAL(1))
                 Case 3
                     'SCN-EVT
                     If colSCN.Contains(strVAL(1)) Then
@@ -337,13 +337,13 @@ Partial Public Class frmSET
                         colEVT = colSCN.Item(strVAL(1))
                         ' A scene and event key that appear twice in the file make Add throw. No
                         ' handler here catches it, so 設定読込 ends with the lists only partly filled.
-                        colEVT.Add(CStr(strVAL(2)), strVAL(3))
+                        colEVT.Add(strVAL(2), strVAL(3))
                         colSCN.Remove(strVAL(1))
                         colSCN.Add(strVAL(1), colEVT)
                     Else
                         '存在しない場合
                         colEVT = New Hashtable()
-                        colEVT.Add(CStr(strVAL(2)), strVAL(3))
+                        colEVT.Add(strVAL(2), strVAL(3))
                         colSCN.Add(strVAL(1), colEVT)
                     End If
             End Select
@@ -562,7 +562,7 @@ Partial Public Class frmSET
         If Not objMCI Is Nothing Then
             bolPLY = True
             ' Plays from the current event position to the end of the event bar's range.
-            objMCI.PLAY(CDec(hscEVT.Value), CDec(hscEVT.Maximum))
+            objMCI.PLAY(hscEVT.Value, hscEVT.Maximum)
         End If
     End Sub
 
@@ -586,7 +586,7 @@ Partial Public Class frmSET
 
             ' Position is clamped to Maximum before it goes into Value, which would throw past it,
             ' and playback is paused there.
-            If CDec(hscWRK.Maximum) <= objMCI.POSITION Then
+            If hscWRK.Maximum <= objMCI.POSITION Then
                 objMCI.POSITION = hscWRK.Maximum
                 btnSTP_Click(sender, e)
             End If
@@ -615,7 +615,7 @@ Partial Public Class frmSET
 
     Private Sub MOV_Scroll()
         If Not objMCI Is Nothing Then
-            objMCI.POSITION = CDec(hscMOV.Value)
+            objMCI.POSITION = hscMOV.Value
 
             If bolPLY = True Then
                 objMCI.PLAY(-1, -1)
@@ -692,7 +692,6 @@ Partial Public Class frmSET
     End Sub
 
     Private Sub btnADJ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnADJ.Click
-        Dim colEVT As New Hashtable
         Dim intSEL As Integer
         Dim itmWRK As ListViewItem
 
@@ -777,7 +776,7 @@ Partial Public Class frmSET
                     picPOS.Width = evtWRK.intWID
                     picPOS.Height = evtWRK.intHIG
 
-                    colEVT.Add(CStr(evtWRK.decKEY), イベント設定(evtWRK.intTYP, CStr(evtWRK.intCMD), evtWRK.intORD, evtWRK.intTIM, Mid(strOK, 2), Mid(strNG, 2), evtWRK.strFLE))
+                    colEVT.Add(CStr(evtWRK.decKEY), イベント設定(evtWRK.intTYP, evtWRK.intCMD, evtWRK.intORD, evtWRK.intTIM, Mid(strOK, 2), Mid(strNG, 2), evtWRK.strFLE))
                 Next
 
                 colSCN(strSCN) = colEVT

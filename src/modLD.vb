@@ -55,7 +55,7 @@ Module modLD
 
 #End Region
 
-    Public strパス As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
+    Public strパス As String = Path.GetDirectoryName(Assembly.GetExecutingAssembly.Location)
     Private strフォルダ As String = ""
     Private colLINI As Hashtable
 
@@ -347,7 +347,6 @@ Module modLD
     Public Function メッセージ取得(ByVal strNAM As String, ByVal strDEF As String) As String
 
         Const strKEY = "[Sonota]"
-        Dim strBUF As String
 
         Try
             If colLINI.Contains(strKEY) = False Then
@@ -355,8 +354,7 @@ Module modLD
             Else
                 ' A key missing from [Sonota] gives Nothing, which throws and falls back to
                 ' strDEF.
-                strBUF = CStr(CType(CType(colLINI(strKEY), Hashtable)(strNAM), ArrayList)(0))
-                Return strBUF
+                Return CStr(CType(CType(colLINI(strKEY), Hashtable)(strNAM), ArrayList)(0))
             End If
 
         Catch ex As Exception
