@@ -209,7 +209,7 @@ Public Class clsPAD
             If joyGetPos(i, typINFO) = JOYERR_NOERROR Then
                 typPAD.intNO = i
                 ' 404 is the size of JOYCAPS with one-byte characters: 4 + 32 + 19 × 4 + 32 + 260.
-                If 0 <> joyGetDevCaps(typPAD.intNO, typCAPS, 404) Then
+                If JOYERR_NOERROR <> joyGetDevCaps(typPAD.intNO, typCAPS, 404) Then
                     Exit For
                 End If
                 Return

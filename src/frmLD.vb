@@ -235,19 +235,19 @@ Public Class frmLD
     Private Sub キー入力(ByVal e As System.Windows.Forms.KeyEventArgs, ByVal bolDWN As Boolean)
         Select Case e.KeyData
             Case Keys.Left
-                typKEY.bolINP(0) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.左) = bolDWN
             Case Keys.Up
-                typKEY.bolINP(1) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.上) = bolDWN
             Case Keys.Right
-                typKEY.bolINP(2) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.右) = bolDWN
             Case Keys.Down
-                typKEY.bolINP(3) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.下) = bolDWN
             Case Keys.Z
-                typKEY.bolINP(8) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.ボタン1) = bolDWN
             Case Keys.X
-                typKEY.bolINP(9) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.ボタン2) = bolDWN
             Case Keys.C
-                typKEY.bolINP(10) = bolDWN
+                typKEY.bolINP(clsPAD.enmPAD.ボタン3) = bolDWN
             Case Keys.Escape
                 If bolDWN Then
                     ' Escape shows or hides the menu. The window is then resized so the game area
@@ -436,9 +436,9 @@ Public Class frmLD
 
         typGUN.bolVIS = False
         ' Index 11 is the crosshair image.
-        typGUN.imgPIC = imgCMD(11)
-        typGUN.intWID = imgCMD(11).Width
-        typGUN.intHIG = imgCMD(11).Height
+        typGUN.imgPIC = imgCMD(clsPAD.enmPAD.銃)
+        typGUN.intWID = imgCMD(clsPAD.enmPAD.銃).Width
+        typGUN.intHIG = imgCMD(clsPAD.enmPAD.銃).Height
 
         colSCN = frmSET.SCENE
         typINF.bolMOS = False
@@ -831,7 +831,7 @@ Public Class frmLD
                     typPIC.intWID = imgCMD(typEVT.intCMD).Width
                     typPIC.intHIG = imgCMD(typEVT.intCMD).Height
 
-                    If typEVT.intCMD = 11 Then
+                    If typEVT.intCMD = clsPAD.enmPAD.銃 Then
                         typPIC.bolVIS = False
                         typGUN.bolVIS = True
                         typINP.intWID = typEVT.intWID
@@ -942,7 +942,7 @@ Public Class frmLD
         intLFT = typGUN.intLFT + (typGUN.intWID * dec倍率 / 2)
 
         If typGUN.bolVIS Then
-            If bolWRK(8) Then
+            If bolWRK(clsPAD.enmPAD.ボタン1) Then
                 objBUL.Top = intTOP
                 objBUL.Left = intLFT
 
@@ -966,8 +966,8 @@ Public Class frmLD
             typINP = colINP(I)
             If typINP.decFR <= objMCI.POSITION Then
                 bolNG = False
-                If typINP.intCMD = 11 Then
-                    bolWRK(11) = False
+                If typINP.intCMD = clsPAD.enmPAD.銃 Then
+                    bolWRK(clsPAD.enmPAD.銃) = False
                     If tsmDEBUG.Checked Then
                         graFRM.DrawRectangle(Pens.Red, _
                                          typINP.intLFT * dec倍率, _
@@ -980,7 +980,7 @@ Public Class frmLD
                         (typINP.intLFT * dec倍率 <= intLFT) And (intLFT <= typINP.intLFT * dec倍率 + typINP.intWID * dec倍率) Then
                         ' The target counts as hit only when button 1 is newly pressed while the
                         ' centre is inside the rectangle.
-                        bolWRK(11) = bolWRK(8)
+                        bolWRK(clsPAD.enmPAD.銃) = bolWRK(clsPAD.enmPAD.ボタン1)
                     End If
                 Else
                     For J As Integer = 0 To 10
@@ -998,13 +998,13 @@ Public Class frmLD
                         スコア加算(500)
                     End If
                     Select Case typINP.intCMD
-                        Case 8
+                        Case clsPAD.enmPAD.ボタン1
                             PlaySOUND(plyBT1)
-                        Case 9
+                        Case clsPAD.enmPAD.ボタン2
                             PlaySOUND(plyBT2)
-                        Case 10
+                        Case clsPAD.enmPAD.ボタン3
                             PlaySOUND(plyBT3)
-                        Case 11
+                        Case clsPAD.enmPAD.銃
                         Case Else
                             PlaySOUND(plyOK)
                     End Select
@@ -1038,9 +1038,9 @@ Public Class frmLD
 
         Dim intWRK As Integer
         If typGUN.bolVIS Then
-            intWRK = 8
+            intWRK = clsPAD.enmPAD.ボタン1
         Else
-            intWRK = 0
+            intWRK = clsPAD.enmPAD.左
         End If
 
         For I As Integer = intWRK To 11
@@ -1054,10 +1054,10 @@ Public Class frmLD
     ''' up, 5 is right and up, 6 is left and down, 7 is right and down.
     ''' </summary>
     Private Function 斜め入力途中(ByVal intCMD As Integer, ByVal intIDX As Integer) As Boolean
-        Return ((intCMD = 4) And ((intIDX = 0) Or (intIDX = 1))) Or _
-                ((intCMD = 5) And ((intIDX = 2) Or (intIDX = 1))) Or _
-                ((intCMD = 6) And ((intIDX = 0) Or (intIDX = 3))) Or _
-                ((intCMD = 7) And ((intIDX = 2) Or (intIDX = 3)))
+        Return ((intCMD = clsPAD.enmPAD.左上) And ((intIDX = clsPAD.enmPAD.左) Or (intIDX = clsPAD.enmPAD.上))) Or _
+                ((intCMD = clsPAD.enmPAD.右上) And ((intIDX = clsPAD.enmPAD.右) Or (intIDX = clsPAD.enmPAD.上))) Or _
+                ((intCMD = clsPAD.enmPAD.左下) And ((intIDX = clsPAD.enmPAD.左) Or (intIDX = clsPAD.enmPAD.下))) Or _
+                ((intCMD = clsPAD.enmPAD.右下) And ((intIDX = clsPAD.enmPAD.右) Or (intIDX = clsPAD.enmPAD.下)))
     End Function
     Private Sub 入力チェック()
         Dim I As Integer
@@ -1075,10 +1075,10 @@ Public Class frmLD
         ' The keyboard has no diagonal keys, so diagonals are built from the pairs of arrow keys
         ' held at the same time.
         With typKEY
-            .bolINP(4) = .bolINP(0) And .bolINP(1)
-            .bolINP(5) = .bolINP(2) And .bolINP(1)
-            .bolINP(6) = .bolINP(0) And .bolINP(3)
-            .bolINP(7) = .bolINP(2) And .bolINP(3)
+            .bolINP(clsPAD.enmPAD.左上) = .bolINP(clsPAD.enmPAD.左) And .bolINP(clsPAD.enmPAD.上)
+            .bolINP(clsPAD.enmPAD.右上) = .bolINP(clsPAD.enmPAD.右) And .bolINP(clsPAD.enmPAD.上)
+            .bolINP(clsPAD.enmPAD.左下) = .bolINP(clsPAD.enmPAD.左) And .bolINP(clsPAD.enmPAD.下)
+            .bolINP(clsPAD.enmPAD.右下) = .bolINP(clsPAD.enmPAD.右) And .bolINP(clsPAD.enmPAD.下)
         End With
 
         For I = 0 To 10
@@ -1087,17 +1087,17 @@ Public Class frmLD
 
         '斜め入力関連
         With typPAD
-            If .bolINP(4) Or .bolINP(5) Then
-                .bolINP(1) = False
+            If .bolINP(clsPAD.enmPAD.左上) Or .bolINP(clsPAD.enmPAD.右上) Then
+                .bolINP(clsPAD.enmPAD.上) = False
             End If
-            If .bolINP(6) Or .bolINP(7) Then
-                .bolINP(3) = False
+            If .bolINP(clsPAD.enmPAD.左下) Or .bolINP(clsPAD.enmPAD.右下) Then
+                .bolINP(clsPAD.enmPAD.下) = False
             End If
-            If .bolINP(5) Or .bolINP(7) Then
-                .bolINP(2) = False
+            If .bolINP(clsPAD.enmPAD.右上) Or .bolINP(clsPAD.enmPAD.右下) Then
+                .bolINP(clsPAD.enmPAD.右) = False
             End If
-            If .bolINP(4) Or .bolINP(6) Then
-                .bolINP(0) = False
+            If .bolINP(clsPAD.enmPAD.左上) Or .bolINP(clsPAD.enmPAD.左下) Then
+                .bolINP(clsPAD.enmPAD.左) = False
             End If
         End With
     End Sub
@@ -1113,30 +1113,30 @@ Public Class frmLD
         End If
 
         With typPAD
-            If .bolINP(4) Or .bolINP(5) Then
+            If .bolINP(clsPAD.enmPAD.左上) Or .bolINP(clsPAD.enmPAD.右上) Then
                 ' Diagonals move 0.7 of the step on each axis, so the total distance is about the
                 ' same as a straight move.
                 typGUN.intTOP -= (intVAL * 0.7)
             End If
-            If .bolINP(6) Or .bolINP(7) Then
+            If .bolINP(clsPAD.enmPAD.左下) Or .bolINP(clsPAD.enmPAD.右下) Then
                 typGUN.intTOP += (intVAL * 0.7)
             End If
-            If .bolINP(5) Or .bolINP(7) Then
+            If .bolINP(clsPAD.enmPAD.右上) Or .bolINP(clsPAD.enmPAD.右下) Then
                 typGUN.intLFT += (intVAL * 0.7)
             End If
-            If .bolINP(4) Or .bolINP(6) Then
+            If .bolINP(clsPAD.enmPAD.左上) Or .bolINP(clsPAD.enmPAD.左下) Then
                 typGUN.intLFT -= (intVAL * 0.7)
             End If
-            If .bolINP(1) Then
+            If .bolINP(clsPAD.enmPAD.上) Then
                 typGUN.intTOP -= intVAL
             End If
-            If .bolINP(3) Then
+            If .bolINP(clsPAD.enmPAD.下) Then
                 typGUN.intTOP += intVAL
             End If
-            If .bolINP(2) Then
+            If .bolINP(clsPAD.enmPAD.右) Then
                 typGUN.intLFT += intVAL
             End If
-            If .bolINP(0) Then
+            If .bolINP(clsPAD.enmPAD.左) Then
                 typGUN.intLFT -= intVAL
             End If
         End With

@@ -12,12 +12,12 @@ Partial Public Class frmSET
                 evtWRK = イベント取得(colWRK, cmbEVT.Text)
 
                 Select Case evtWRK.intTYP
-                    Case 1
+                    Case enmイベント.ジャンプ
                         '音声
                         rdoEVT1.Checked = True
 
                         SetList(lstSCN, evtWRK.colSCN1)
-                    Case 2
+                    Case enmイベント.入力
                         '処理
                         rdoEVT2.Checked = True
 
@@ -37,7 +37,7 @@ Partial Public Class frmSET
                         picPOS.Top = evtWRK.intTOP
                         picPOS.Width = evtWRK.intWID
                         picPOS.Height = evtWRK.intHIG
-                    Case 3
+                    Case enmイベント.画像
                         '画像
                         rdoEVT3.Checked = True
 
@@ -54,10 +54,10 @@ Partial Public Class frmSET
                         picPOS.Top = evtWRK.intTOP
                         picPOS.Width = evtWRK.intWID
                         picPOS.Height = evtWRK.intHIG
-                    Case 4
+                    Case enmイベント.終了
                         '文章
                         rdoEVT4.Checked = True
-                    Case 5
+                    Case enmイベント.音楽
                         'BGM
                         rdoEVT5.Checked = True
 
@@ -447,7 +447,7 @@ Partial Public Class frmSET
         If rdoEVT2.Checked Then
             ' Other indices take the image at the same position in frmLD.imlHNT, so that list must
             ' follow the order of cmbCMD's items. Index 11 shows no image.
-            If cmbCMD.SelectedIndex <> 11 Then
+            If cmbCMD.SelectedIndex <> clsPAD.enmPAD.銃 Then
                 picPOS.Image = frmLD.imlHNT.Images(cmbCMD.SelectedIndex)
             Else
                 picPOS.Image = Nothing
