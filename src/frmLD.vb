@@ -493,13 +493,13 @@ Public Class frmLD
 
             ' The first scene of title type is where play starts. If there is none, intUSE stays 0
             ' and play starts at the first row.
-            If Val(typINF.strSAV(I, 3)) = enmシーン種類.タイトル And bolUSE = False Then
+            If Val(typINF.strSAV(I, enm項目.種類)) = enmシーン種類.タイトル And bolUSE = False Then
                 intUSE = I
                 bolUSE = True
             End If
 
             colEVT(I) = New ArrayList
-            strNAM = typINF.strSAV(I, 1)
+            strNAM = typINF.strSAV(I, enm項目.シーン)
 
             If colSCN.Contains(strNAM) Then
                 colWRK = colSCN(strNAM)
@@ -547,7 +547,7 @@ Public Class frmLD
         objMCI.CloseFile()
         objMCI.OpenFile(frmMV, "MOV1")
         ' The end time of the last scene is set to the movie length.
-        typINF.strSAV(typINF.intROW, 4) = objMCI.MAX
+        typINF.strSAV(typINF.intROW, enm項目.終了) = objMCI.MAX
 
         '初期化
         If bolOPN Then
@@ -561,7 +561,7 @@ Public Class frmLD
         End If
 
         typSCR.intNOW = 0
-        シーン移動(typINF.strSAV(intUSE, 1))
+        シーン移動(typINF.strSAV(intUSE, enm項目.シーン))
         tsmPAUSE.Checked = False
         timCHK.Enabled = True
     End Sub
@@ -633,7 +633,7 @@ Public Class frmLD
         End If
 
         For I As Integer = 0 To typINF.intROW
-            If typINF.strSAV(I, 1) = strSCN Then
+            If typINF.strSAV(I, enm項目.シーン) = strSCN Then
                 Return I
             End If
         Next
@@ -734,7 +734,7 @@ Public Class frmLD
             typSCR.intNOW = 0
         End If
 
-        typINF.intTYP = Val(typINF.strSAV(I, 3))
+        typINF.intTYP = Val(typINF.strSAV(I, enm項目.種類))
 
         Select Case typINF.intTYP
 
@@ -756,14 +756,14 @@ Public Class frmLD
         colONG = New ArrayList
         colPIC = New ArrayList
         colINP = New ArrayList
-        objMCI.PLAY(Val(typINF.strSAV(I, 2)), Val(typINF.strSAV(I, 4)))
+        objMCI.PLAY(Val(typINF.strSAV(I, enm項目.開始)), Val(typINF.strSAV(I, enm項目.終了)))
         ' Scene end time, used both for the game-over wait and as a failure point for input
         ' windows.
-        typINF.decOVR = Val(typINF.strSAV(I, 4))
+        typINF.decOVR = Val(typINF.strSAV(I, enm項目.終了))
         typINF.strSCN = strSCN
-        typINF.bolREN = CBoolX(typINF.strSAV(I, 5))
-        typINF.intAIM = Val(typINF.strSAV(I, 6))
-        typINF.intBUL = Val(typINF.strSAV(I, 7))
+        typINF.bolREN = CBoolX(typINF.strSAV(I, enm項目.連射))
+        typINF.intAIM = Val(typINF.strSAV(I, enm項目.照準))
+        typINF.intBUL = Val(typINF.strSAV(I, enm項目.弾丸))
         objBUL.Type = typINF.intBUL
 
         シーン移動詳細(I)

@@ -48,17 +48,17 @@ Partial Public Class frmSET
         ' before the rest of it runs.
         tabSET.SelectedIndex = 1
         With lstSAV.Items(intROW)
-            lblSCN.Text = .SubItems(1).Text
+            lblSCN.Text = .SubItems(enm項目.シーン).Text
             hscEVT.Minimum = 0
             ' Widen the range to the whole movie first, so assigning the scene start cannot fall
             ' outside the old range. Then narrow it to the scene's start and end.
             hscEVT.Maximum = objMCI.MAX
             Try
-                hscEVT.Value = Val(.SubItems(2).Text)
+                hscEVT.Value = Val(.SubItems(enm項目.開始).Text)
             Catch ex As Exception
             End Try
-            hscEVT.Minimum = Val(.SubItems(2).Text)
-            hscEVT.Maximum = Val(.SubItems(4).Text)
+            hscEVT.Minimum = Val(.SubItems(enm項目.開始).Text)
+            hscEVT.Maximum = Val(.SubItems(enm項目.終了).Text)
         End With
         If colSCN.Contains(lblSCN.Text) Then
             colEVT = colSCN(lblSCN.Text)
@@ -191,7 +191,7 @@ Partial Public Class frmSET
             hscEVT.Value = 0
             ' The last scene's end follows the new movie length.
             If lstSAV.Items.Count > 0 Then
-                lstSAV.Items(lstSAV.Items.Count - 1).SubItems(4).Text = objMCI.MAX
+                lstSAV.Items(lstSAV.Items.Count - 1).SubItems(enm項目.終了).Text = objMCI.MAX
             End If
         End If
     End Sub
@@ -234,7 +234,7 @@ Partial Public Class frmSET
         If 項目確認(strSET) Then
             objNEW = New ListViewItem()
             With objNEW
-                .SubItems(0).Text = strSET(0)
+                .SubItems(enm項目.ソート).Text = strSET(enm項目.ソート)
                 ' Sub-items are added in enm項目 order, so column indexes follow the enum.
                 For intCNT As enm項目 = enm項目.シーン To enm項目.弾丸
                     .SubItems.Add(strSET(intCNT))
@@ -255,7 +255,7 @@ Partial Public Class frmSET
         intROW = 選択行(True)
         If intROW = -1 Then Exit Sub
         If Not 項目確認(strSET, intROW) Then Exit Sub
-        strNAM = lstSAV.Items(intROW).SubItems(1).Text
+        strNAM = lstSAV.Items(intROW).SubItems(enm項目.シーン).Text
         ' The event table moves under the new name. An empty table is not re-added, so colSCN
         ' holds only non-empty tables.
         If colSCN.Contains(strNAM) Then
@@ -280,7 +280,7 @@ Partial Public Class frmSET
         Dim strNAM As String                    '古シーン名
         intROW = 選択行(True)
         If intROW = -1 Then Exit Sub
-        strNAM = lstSAV.Items(intROW).SubItems(1).Text
+        strNAM = lstSAV.Items(intROW).SubItems(enm項目.シーン).Text
         If colSCN.Contains(strNAM) Then colSCN.Remove(strNAM)
         lstSAV.Items.RemoveAt(intROW)
         リスト更新()
@@ -304,18 +304,18 @@ Partial Public Class frmSET
         lstOK_SelectedIndexChanged(Nothing, Nothing)
         lstNG_SelectedIndexChanged(Nothing, Nothing)
         For intROW = 0 To lstSAV.Items.Count - 1
-            strSCN = lstSAV.Items(intROW).SubItems(1).Text
+            strSCN = lstSAV.Items(intROW).SubItems(enm項目.シーン).Text
             cmbOVR.Items.Add(strSCN)
             lstSCN.Items.Add(strSCN)
             lstOK.Items.Add(strSCN)
             lstNG.Items.Add(strSCN)
-            With lstSAV.Items(intROW).SubItems(4)
+            With lstSAV.Items(intROW).SubItems(enm項目.終了)
                 If intROW = lstSAV.Items.Count - 1 Then
                     .Text = objMCI.MAX
                 Else
                     ' A scene ends one unit before the next row's start, e.g. the next row starts
                     ' at 5000, so this one ends at 4999. The last row ends at the movie length.
-                    .Text = Val(lstSAV.Items(intROW + 1).SubItems(2).Text) - 1
+                    .Text = Val(lstSAV.Items(intROW + 1).SubItems(enm項目.開始).Text) - 1
                 End If
             End With
         Next intROW
@@ -349,7 +349,7 @@ Partial Public Class frmSET
         ' A rename or delete is carried into every jump and branch event of every scene. strNEW =
         ' "" means the old name is dropped from the scene lists.
         For intROW As Integer = lstSAV.Items.Count - 1 To 0 Step -1
-            strSCN = lstSAV.Items(intROW).SubItems(1).Text
+            strSCN = lstSAV.Items(intROW).SubItems(enm項目.シーン).Text
             If Not colSCN.Contains(strSCN) Then Continue For
             bolCNG = False
             colEVT = colSCN(strSCN)
@@ -428,8 +428,8 @@ Partial Public Class frmSET
             With lstSAV.Items(intR)
                 ' The row being modified is not compared against itself.
                 If intR <> intROW Then
-                    bolNAM = .SubItems(1).Text = strVAL(enm項目.シーン)
-                    bolPOS = Val(.SubItems(2).Text) = hscMOV.Value
+                    bolNAM = .SubItems(enm項目.シーン).Text = strVAL(enm項目.シーン)
+                    bolPOS = Val(.SubItems(enm項目.開始).Text) = hscMOV.Value
                 End If
             End With
             If bolNAM Then

@@ -142,20 +142,20 @@ Partial Public Class frmSET
         If intIDX <> -1 Then
             itmWRK = lstSAV.Items(intIDX)
 
-            txtNAM.Text = itmWRK.SubItems(1).Text
+            txtNAM.Text = itmWRK.SubItems(enm項目.シーン).Text
 
             Try
                 ' A saved time outside hscMOV's range leaves the bar where it was instead of
                 ' failing the click. MOV_Scroll then seeks to that old value.
-                hscMOV.Value = Val(itmWRK.SubItems(2).Text)
+                hscMOV.Value = Val(itmWRK.SubItems(enm項目.開始).Text)
             Catch ex As Exception
 
             End Try
 
-            cmbTYP.SelectedIndex = Val(itmWRK.SubItems(3).Text)
-            chkREN.Checked = CBoolX(itmWRK.SubItems(5).Text)
-            cmbAIM.SelectedIndex = Val(itmWRK.SubItems(6).Text)
-            cmbBUL.SelectedIndex = Val(itmWRK.SubItems(7).Text)
+            cmbTYP.SelectedIndex = Val(itmWRK.SubItems(enm項目.種類).Text)
+            chkREN.Checked = CBoolX(itmWRK.SubItems(enm項目.連射).Text)
+            cmbAIM.SelectedIndex = Val(itmWRK.SubItems(enm項目.照準).Text)
+            cmbBUL.SelectedIndex = Val(itmWRK.SubItems(enm項目.弾丸).Text)
 
             MOV_Scroll()
 
@@ -215,14 +215,14 @@ Partial Public Class frmSET
             For intCNT As Integer = 0 To lstSAV.Items.Count - 1
                 With lstSAV.Items.Item(intCNT)
                     strWRK = strWRK & "2" & vbTab
-                    strWRK = strWRK & .SubItems(1).Text & vbTab
-                    strWRK = strWRK & .SubItems(2).Text & vbTab
-                    strWRK = strWRK & .SubItems(3).Text & vbTab
+                    strWRK = strWRK & .SubItems(enm項目.シーン).Text & vbTab
+                    strWRK = strWRK & .SubItems(enm項目.開始).Text & vbTab
+                    strWRK = strWRK & .SubItems(enm項目.種類).Text & vbTab
                     ' Subitem 4 is skipped, matching the loader, which leaves that column empty
                     ' and shifts the later fields by one.
-                    strWRK = strWRK & .SubItems(5).Text & vbTab
-                    strWRK = strWRK & .SubItems(6).Text & vbTab
-                    strWRK = strWRK & .SubItems(7).Text & vbCrLf
+                    strWRK = strWRK & .SubItems(enm項目.連射).Text & vbTab
+                    strWRK = strWRK & .SubItems(enm項目.照準).Text & vbTab
+                    strWRK = strWRK & .SubItems(enm項目.弾丸).Text & vbCrLf
                 End With
             Next
 
@@ -701,7 +701,7 @@ Partial Public Class frmSET
             frmADJ.intSEL = intSEL
 
             itmWRK = lstSAV.Items(intSEL)
-            frmADJ.lblNAM.Text = itmWRK.SubItems(1).Text
+            frmADJ.lblNAM.Text = itmWRK.SubItems(enm項目.シーン).Text
             itmWRK = Nothing
 
             RemoveHandler frmADJ.btnOK.Click, AddressOf btnOK_Click
@@ -742,12 +742,12 @@ Partial Public Class frmSET
         For intCNT1 As Integer = intNEW To lstSAV.Items.Count - 1
             itmWRK = lstSAV.Items(intCNT1)
 
-            itmWRK.SubItems(2).Text = CStr(Val(itmWRK.SubItems(2).Text) + Val(frmADJ.txtMSEC.Text) * intVAL)
-            itmWRK.SubItems(4).Text = CStr(Val(itmWRK.SubItems(4).Text) + Val(frmADJ.txtMSEC.Text) * intVAL)
+            itmWRK.SubItems(enm項目.開始).Text = CStr(Val(itmWRK.SubItems(enm項目.開始).Text) + Val(frmADJ.txtMSEC.Text) * intVAL)
+            itmWRK.SubItems(enm項目.終了).Text = CStr(Val(itmWRK.SubItems(enm項目.終了).Text) + Val(frmADJ.txtMSEC.Text) * intVAL)
 
-            itmWRK.SubItems(0).Text = Format(Val(itmWRK.SubItems(2).Text), strFMT)
+            itmWRK.SubItems(enm項目.ソート).Text = Format(Val(itmWRK.SubItems(enm項目.開始).Text), strFMT)
 
-            strSCN = itmWRK.SubItems(1).Text
+            strSCN = itmWRK.SubItems(enm項目.シーン).Text
 
             If colSCN.Contains(strSCN) Then
                 colWRK = colSCN.Item(strSCN)
