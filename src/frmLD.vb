@@ -722,11 +722,11 @@ Public Class frmLD
     End Sub
     ' シーン移動
     Private Function シーン移動(ByVal strSCN As String) As Boolean
-        ' Moving to a scene resets the input cooldown.
         Dim I As Integer = CHK_SCENE(strSCN)
         If I = -1 Then
             Return False
         End If
+        ' Moving to a scene resets the input cooldown.
         typPAD.intTIM = 0
 
         ' Leaving a title scene for a different scene starts a new game with the score at 0.

@@ -23,8 +23,8 @@ Partial Public Class frmSET
     Private bolPLY As Boolean                                            'プレビュー動作中
     Private objMCI As clsMCI                                             'MCI
 
-    '背景音楽変数
-    Private pntMUS As Point                                              'スクロールバー位置
+    '範囲指定変数
+    Private pntMUS As Point                                              'ドラッグ開始位置
     ''' <summary>
     ''' These flags are plain Booleans with no locking. They only work as reentrancy guards as long
     ''' as every reader and writer runs on the UI thread.

@@ -23,7 +23,7 @@ Module modLD
         Dim intTOP As Integer       'マスター貼付位置
         Dim intWID As Integer       'マスター貼付位置
         Dim intHIG As Integer       'マスター貼付位置
-        Dim strFLE As String        'LBXファイル名
+        Dim strFLE As String        '画像・音楽ファイル名
     End Structure
 
     Public Enum enm項目
@@ -121,7 +121,7 @@ Module modLD
 
     ''' <summary>
     ''' The record has eight comma fields: type, command, fixed flag, duration, scenes1, scenes2,
-    ''' "L|T|W|H" and file name. For example "1,2,0,30,a|b,,10|20|300|200,x.lbx" gives scenes1 {a,
+    ''' "L|T|W|H" and file name. For example "1,2,0,30,a|b,,10|20|300|200,x.png" gives scenes1 {a,
     ''' b}, an empty scenes2 and WID 300. Fewer fields, or a key not in colEVT, throw
     ''' IndexOutOfRangeException. Val turns non-numeric text into 0.
     ''' </summary>
