@@ -136,7 +136,8 @@ Public Class clsMCI
         Call SendString("window " & strMOV & " handle " & ctrMOV.Handle.ToString() & " wait")
 
         ' The reply lists left, top, width and height, so "0 0 640 480" gives a 640 by 480 source;
-        ' fewer than four fields before its null, as when the query fails, fall back to a square 1 by 1.
+        ' fewer than four fields before its null, as when the query fails, fall back to a square
+        ' 1 by 1.
         Call SendString("where " & strMOV & " source", strRTN)
         strARY = Split(Split(strRTN, Chr(0))(0), " ")
 
